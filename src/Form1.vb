@@ -21,7 +21,7 @@ Public Class Form1
                 Dim i As Integer = 0
                 Do While i < wFiles.Count
 
-                    Dim sArray() As String = Split(wFiles(i).ToString, "\")
+                    Dim sArray() As String = Split(wFiles(i).ToString, IO.Path.DirectorySeparatorChar)
                     ' Only the text after the first dot is compared, case-sensitively, so
                     ' "engine.wav" matches while "engine.WAV" does not.
                     Dim ext As String = Split(sArray(sArray.Count - 1).ToString, ".")(1).ToString
@@ -61,7 +61,7 @@ Public Class Form1
         If WavList.SelectedItem Is Nothing Then
             Exit Sub
         End If
-        Dim sArray() As String = Split(WavList.SelectedItem.ToString, "\")
+        Dim sArray() As String = Split(WavList.SelectedItem.ToString, IO.Path.DirectorySeparatorChar)
         ' FileLen gives bytes divided by 1000, so 20480 bytes shows as 20.48 ko.
         fInfo.Text = "File: " & sArray(sArray.Count - 1).ToString & " | " & FileLen(WavList.SelectedItem.ToString) / 1000 & " ko"
     End Sub
@@ -101,7 +101,7 @@ Public Class Form1
         stm = IO.File.CreateText(OrbiterPath.Text & "\Sound\MoreSoundUninstall.bat")
 
         Do While i < WavList.Items.Count
-            Dim sArray() As String = Split(WavList.Items(i).ToString, "\")
+            Dim sArray() As String = Split(WavList.Items(i).ToString, IO.Path.DirectorySeparatorChar)
 
             ' This is set before the copy, so 4 files show 0, 25, 50 and 75.
             CopyProgress.Value = (i / WavList.Items.Count) * 100
