@@ -24,7 +24,7 @@ Public Class Form1
                     Dim sArray() As String = Split(wFiles(i).ToString, IO.Path.DirectorySeparatorChar)
                     ' Only the text after the first dot is compared, case-sensitively, so
                     ' "engine.wav" matches while "engine.WAV" does not.
-                    Dim ext As String = Split(sArray(sArray.Count - 1).ToString, ".")(1).ToString
+                    Dim ext As String = Split(sArray(sArray.Count - 1).ToString & ".", ".")(1).ToString
 
                     If ext = "wav" Then
                         WavList.Items.Add(wFiles(i).ToString)

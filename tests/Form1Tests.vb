@@ -70,7 +70,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ChoosingOrbiterListsOnlyItsWavFiles()
-        Dim folder = Orbiter("engine.wav", "Loud.WAV", "notes.txt", "wind.wav")
+        Dim folder = Orbiter("engine.wav", "Loud.WAV", "notes.txt", "README", "wind.wav")
         Dim form = Shown()
         Choose(form, "OrbiterPathDial", "SelectOrbiterPath", folder)
         Dim vessel = Path.Combine(folder, "Sound", "Vessel")
