@@ -38,6 +38,8 @@ Public Class Form1
                 OrbiterPathOK = True
 
             Else
+                OrbiterPathOK = False
+                startBackup.Enabled = False
                 MsgBox("Incorrect Orbiter path:" & vbCrLf & "Cannot find " & Chr(39) & "Sound" & Chr(39) & " folder in " & Chr(39) & OrbiterPath.Text & Chr(39) & ".", MsgBoxStyle.Critical, "Wrong path")
             End If
 
