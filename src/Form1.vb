@@ -119,7 +119,7 @@ Public Class Form1
 
             stm.WriteLine("@copy " & Chr(34) & BackupFolder.Text & "\OrbiterSoundBackup\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".bak" & Chr(34) & " " & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\*.wav" & Chr(34) & ">nul")
             stm.WriteLine("cls")
-            stm.WriteLine("@echo Uninstalling ... (" & OrbiterPath.Text & "\Sound\Vessel\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".wav).")
+            stm.WriteLine("@echo Uninstalling ... (" & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".wav" & Chr(34) & ").")
         Loop
         stm.WriteLine("cls")
         stm.WriteLine("@echo Uninstall complete. Files are correctly restored.")
