@@ -24,7 +24,7 @@ Public Class Form1
                     Dim sArray() As String = Split(wFiles(i).ToString, IO.Path.DirectorySeparatorChar)
                     ' Only the text after the first dot is compared, case-sensitively, so
                     ' "engine.wav" matches while "engine.WAV" does not.
-                    Dim ext As String = Split(sArray(sArray.Count - 1).ToString & ".", ".")(1).ToString
+                    Dim ext As String = Split(sArray(sArray.Count - 1) & ".", ".")(1)
 
                     If ext = "wav" Then
                         WavList.Items.Add(wFiles(i).ToString)
@@ -65,7 +65,7 @@ Public Class Form1
         End If
         Dim sArray() As String = Split(WavList.SelectedItem.ToString, IO.Path.DirectorySeparatorChar)
         ' FileLen gives bytes divided by 1000, so 20480 bytes shows as 20.48 ko.
-        fInfo.Text = "File: " & sArray(sArray.Count - 1).ToString & " | " & FileLen(WavList.SelectedItem.ToString) / 1000 & " ko"
+        fInfo.Text = "File: " & sArray(sArray.Count - 1) & " | " & FileLen(WavList.SelectedItem.ToString) / 1000 & " ko"
     End Sub
 
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -110,16 +110,16 @@ Public Class Form1
             Try
                 ' The backup name keeps only the text before the first dot: "engine.wav" becomes
                 ' "engine.bak". A failed copy is skipped silently.
-                FileIO.FileSystem.CopyFile(WavList.Items(i).ToString, BackupFolder.Text & "\OrbiterSoundBackup\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".bak")
+                FileIO.FileSystem.CopyFile(WavList.Items(i).ToString, BackupFolder.Text & "\OrbiterSoundBackup\" & Split(sArray(sArray.Count - 1), ".")(0) & ".bak")
             Catch ex As Exception
                 'nothing
             End Try
 
             i = i + 1
 
-            stm.WriteLine("@copy " & Chr(34) & BackupFolder.Text & "\OrbiterSoundBackup\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".bak" & Chr(34) & " " & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\*.wav" & Chr(34) & ">nul")
+            stm.WriteLine("@copy " & Chr(34) & BackupFolder.Text & "\OrbiterSoundBackup\" & Split(sArray(sArray.Count - 1), ".")(0) & ".bak" & Chr(34) & " " & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\*.wav" & Chr(34) & ">nul")
             stm.WriteLine("cls")
-            stm.WriteLine("@echo Uninstalling ... (" & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\" & Split(sArray(sArray.Count - 1).ToString, ".")(0).ToString & ".wav" & Chr(34) & ").")
+            stm.WriteLine("@echo Uninstalling ... (" & Chr(34) & OrbiterPath.Text & "\Sound\Vessel\" & Split(sArray(sArray.Count - 1), ".")(0) & ".wav" & Chr(34) & ").")
         Loop
         stm.WriteLine("cls")
         stm.WriteLine("@echo Uninstall complete. Files are correctly restored.")
